@@ -500,7 +500,7 @@ Partial Public Class ModelOutputSupport
 		' Find the Row with the linkname
 		myTable = m_MODSIMOutputDS.Tables("LinksInfo")
 		' Single quotes are doubled so the name stays one string literal inside the Select filter.
-		foundRows = myTable.Select("Name = '" & Replace(linkName, "'", "''") & "'")
+		foundRows = myTable.Select("LName = '" & Replace(linkName, "'", "''") & "'")
 		If foundRows.Length = 1 Then
 			Dim n As Integer = CInt(foundRows(0)("LNumber"))
 			Return n
@@ -518,6 +518,7 @@ Partial Public Class ModelOutputSupport
         m_MODSIMOutputDS.Tables("RES_STOROutput").Clear()
 
         m_MODSIMOutputDS.Tables("DEMOutput").Clear()
+        m_MODSIMOutputDS.Tables("NON_STOROutput").Clear()
 
         Dim noOfRows As Object
         Dim myTable As DataTable = m_MODSIMOutputDS.Tables("DEMOutput")
