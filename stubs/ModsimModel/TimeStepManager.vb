@@ -29,8 +29,9 @@ Public Class TimeStepManager
         timeStepsList.Columns.Add("EndDate", GetType(DateTime))
         endingDate = startingDate
         For i = 1 To numSteps
-            timeStepsList.Rows.Add(endingDate, IncrementIniDate(endingDate))
-            endingDate = IncrementIniDate(endingDate)
+            Dim stepStart As DateTime = endingDate
+            endingDate = IncrementIniDate(stepStart)
+            timeStepsList.Rows.Add(stepStart, endingDate)
         Next
     End Sub
 
