@@ -464,6 +464,12 @@ Public Class ManageUnits
                     cur_row = cur_row + 1
                     ds_ini_date = ds_date
                     ds_date = us_date
+                    ' A step that began on an input date holds only its first part; when the
+                    ' next input date falls inside it, go on from that row to add the rest below.
+                    If Targets = False And next_date = ds_date AndAlso CDate(DT.Rows(cur_row + 1)(0)) < ds_ini_date Then
+                        cur_row = cur_row + 1
+                        next_date = DT.Rows(cur_row)(0)
+                    End If
                 End If
 
                 ' When an input date falls strictly inside the current step, the remaining

@@ -50,6 +50,9 @@ Public Class ManageUnitsTests
         Dim ts As TimeSeries = ManageUnits.Fix_Timeseries(Series("acre-ft/day", #1/1/2000#, 1.0, #2/16/2000#, 2.0), mi, False)
         Assert.Equal({31.0, 15 + 14 * 2.0, 31 * 2.0}, Values(ts).Take(3))
         Assert.Equal(CDate(mi.TimeStepManager.timeStepsList.Rows(23)(0)), CDate(ts.GetDataTable.Rows(23)(0)))
+        ' A step that begins on an input date takes the rest of the step from the next input date inside it.
+        ts = ManageUnits.Fix_Timeseries(Series("acre-ft/day", #1/1/2000#, 1.0, #1/16/2000#, 2.0), mi, False)
+        Assert.Equal({15 + 16 * 2.0, 29 * 2.0, 31 * 2.0}, Values(ts).Take(3))
 
         ' A series that doesn't vary by year is moved into the run's years and repeated each year.
         ts = Series("acre-ft/month", #1/1/1990#, 10.0, #7/1/1990#, 20.0)
