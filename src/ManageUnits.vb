@@ -174,8 +174,7 @@ Public Class ManageUnits
                                              ByVal Forecast As Boolean) As Boolean
         Try
             ' Work is done on ts itself; the reassignment only changes the local reference.
-            ' Fix_Timeseries catches its own exceptions, so False here comes only from one
-            ' raised before its Try block.
+            ' Fix_Timeseries rethrows what fails in it, so a series it can't fit gives False.
             ts = Fix_Timeseries(ts, ModsimModel, False, , , Forecast)
             Return (True)
         Catch ex As Exception
@@ -260,7 +259,7 @@ Public Class ManageUnits
             End If
             DT = ts.GetDataTable
             DT.DefaultView.Sort = DT.Columns(0).ColumnName + " ASC"
-            DT = ts.GetDataTable.DefaultView.Table
+            DT = ts.GetDataTable.DefaultView.ToTable()
             ' Copies column names and DataTypes only, with no rows, keys or expressions.
             Dim NewTable As DataTable = SetUpColumnsForDT(DT.Columns)
 
@@ -317,6 +316,11 @@ Public Class ManageUnits
                 For last_row = cur_row To last_row - 1
                     DT.Rows(cur_row).Delete()
                 Next
+                ' The entries moved a year on are put back in date order, and last_row counts
+                ' only the first year's entries that are kept.
+                DT.DefaultView.Sort = DT.Columns(0).ColumnName + " ASC"
+                DT = DT.DefaultView.ToTable()
+                last_row = DT.Rows.Count
 
                 ' now, copy 1st year's targets to all others
                 For final_row = 1 To EndDate.Year - StartDate.Year + 1
@@ -514,7 +518,7 @@ Public Class ManageUnits
             Loop Until (Targets = False And ds_date >= EndDate) Or (Targets = True And ds_date > EndDate)
 
             ' Output rows take the timeStepsList dates by position, so row i must match step
-            ' i. If NewTable has fewer rows, this throws, the Catch returns ts, and SetTable
+            ' i. If NewTable has fewer rows, this throws, the Catch rethrows, and SetTable
             ' is never called.
             For cur_row = 0 To ModsimModel.TimeStepManager.timeStepsList.Rows.Count - 1
                 NewTable.Rows(cur_row)(0) = CDate(ModsimModel.TimeStepManager.timeStepsList.Rows(cur_row)(0))
@@ -528,7 +532,7 @@ Public Class ManageUnits
             Return ts
 
         Catch eEx As Exception
-            Return ts
+            Throw
         End Try
 
     End Function

@@ -132,7 +132,7 @@ Partial Public Class ModelOutputSupport
 
         myTable = m_MODSIMOutputDS.Tables("NON_STOROutput")
 
-		If Not OutputControlInfo.nonStorage_output Then
+		If OutputControlInfo.nonStorage_output Then
 			If Not OutputControlInfo.Inflow Then myTable.Columns.Remove("Inflow")
 			If Not OutputControlInfo.Flow_Thru Then myTable.Columns.Remove("Flow_Thru")
 			If Not OutputControlInfo.Rout_Ret Then myTable.Columns.Remove("Rout_Ret")
@@ -442,9 +442,10 @@ Partial Public Class ModelOutputSupport
 	End Sub
 
 	''' <summary>
-	''' Every writer must have been opened by InitializeForOutput, or Close fails on Nothing.
+	''' Closes the writers opened by InitializeForOutput; in-memory output has none to close.
 	''' </summary>
 	Public Sub FinilizeOutput()
+		If m_LinksOutputCSV Is Nothing Then Return
 		m_LinksOutputCSV.Close()
 		m_DEMOutputCSV.Close()
 		m_RESOutputCSV.Close()
@@ -554,9 +555,11 @@ Partial Public Class ModelOutputSupport
 		AddUserOutVarToTables(VarName, linkOutputVar, nodeOutputVar)
 
 		' Writers are closed before reinitializing so the new output files are created with the
-		' added columns. Keep this order.
-		FinilizeOutput()
-		InitializeForOutput(mi)
+		' added columns. Keep this order. In-memory output has no files to rewrite.
+		If Not m_LinksOutputCSV Is Nothing Then
+			FinilizeOutput()
+			InitializeForOutput(mi)
+		End If
 	End Sub
 #End Region
 

@@ -51,10 +51,11 @@ Public Class MyDBUtils
             GetTableFromDB = rv.Tables("QueryTable")
             ' Filled under a fixed name, then renamed to the caller's table name.
             GetTableFromDB.TableName = m_TableName
-            Call CloseDBConnection()
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             GetTableFromDB = Nothing
+        Finally
+            Call CloseDBConnection()
         End Try
     End Function
 
@@ -64,12 +65,14 @@ Public Class MyDBUtils
             Dim cmd As OleDbCommand = New OleDbCommand()
             cmd.Connection = conn
             cmd.CommandText = queryString
-            ' If the command fails, this returns 0, the Integer default, the same as a command
+            ' If the command fails, this returns -1, so that callers tell it from a command
             ' that changed no rows.
             ExecuteQuery = cmd.ExecuteNonQuery()
-            CloseDBConnection()
         Catch ex As Exception
             If Not silent = True Then MessageBox.Show(ex.Message)
+            ExecuteQuery = -1
+        Finally
+            CloseDBConnection()
         End Try
     End Function
 End Class

@@ -53,12 +53,23 @@ Public Class ManageUnitsTests
         ' A step that begins on an input date takes the rest of the step from the next input date inside it.
         ts = ManageUnits.Fix_Timeseries(Series("acre-ft/day", #1/1/2000#, 1.0, #1/16/2000#, 2.0), mi, False)
         Assert.Equal({15 + 16 * 2.0, 29 * 2.0, 31 * 2.0}, Values(ts).Take(3))
+        ' Rows entered out of date order are taken in date order.
+        ts = ManageUnits.Fix_Timeseries(Series("acre-ft/day", #2/16/2000#, 2.0, #1/1/2000#, 1.0), mi, False)
+        Assert.Equal({31.0, 15 + 14 * 2.0, 31 * 2.0}, Values(ts).Take(3))
+        ' A series that can't be fitted, such as one with a blank value, is reported.
+        Assert.False(ManageUnits.Format_Timeseries(Series("acre-ft/month", #1/1/2000#, DBNull.Value), mi, False))
 
-        ' A series that doesn't vary by year is moved into the run's years and repeated each year.
+        ' A series that doesn't vary by year is moved into the run's years and repeated each year;
+        ' entries past its first year are dropped.
+        ts = Series("acre-ft/month", #1/1/1990#, 10.0, #7/1/1990#, 20.0, #1/1/1991#, 30.0)
+        ts.VariesByYear = False
+        Assert.True(ManageUnits.Format_Timeseries(ts, New Model(ModsimRunTimeStep.timeStep_month, #1/1/2000#, 36), False))
+        Assert.Equal(Enumerable.Repeat({10.0, 20.0}, 3).SelectMany(Function(p) p.SelectMany(Function(v) Enumerable.Repeat(v, 6))), Values(ts))
+        ' From a start in mid-year, the entries before it come after it, a year on.
         ts = Series("acre-ft/month", #1/1/1990#, 10.0, #7/1/1990#, 20.0)
         ts.VariesByYear = False
-        Assert.True(ManageUnits.Format_Timeseries(ts, mi, False))
-        Assert.Equal(Enumerable.Repeat({10.0, 20.0}, 2).SelectMany(Function(p) p.SelectMany(Function(v) Enumerable.Repeat(v, 6))), Values(ts))
+        Assert.True(ManageUnits.Format_Timeseries(ts, New Model(ModsimRunTimeStep.timeStep_month, #7/1/2000#, 12), False))
+        Assert.Equal({20.0, 10.0}.SelectMany(Function(v) Enumerable.Repeat(v, 6)), Values(ts))
 
         ' Targets hold each step's end; without an initial volume, the steps before the first target hold 0.
         ts = Series(ManageUnits.English_Rates(1), #3/1/2000#, 3.0)

@@ -167,6 +167,16 @@ Public Class ModelOutputSupportTests
                       "Nodes,Salinity,Single,DEMOutput", "Nodes,Salinity,Single,RESOutput", _
                       "Nodes,Salinity,Single,RES_STOROutput", "Nodes,Salinity,Single,NON_STOROutput"}, _
                      File.ReadAllLines(Path.Combine(dir, "runOutputTablesInfo.csv")))
+
+        ' In-memory output takes the variable into its table and writes no file.
+        dir = TempDir()
+        mi = Build(Path.Combine(dir, "run.xy"))
+        userOutput = New ModelOutputSupport(mi, True)
+        userOutput.AddUserDefinedOutputVariable(mi, "Velocity", True, False, "Single")
+        userOutput.AddLinksOutput(mi)
+        userOutput.FinilizeOutput()
+        Assert.Equal("22", userOutput.m_MODSIMOutputDS.LinksOutput.Rows(1)("Velocity"))
+        Assert.Empty(Directory.GetFiles(dir))
     End Sub
 
     Private Sub FillVelocity(ByVal myLink As Link, ByRef row As DataRow) Handles userOutput.AddCurrentUserLinkOutput

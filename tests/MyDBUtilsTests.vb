@@ -38,11 +38,14 @@ Public Class MyDBUtilsTests
     <Fact> Public Sub BadSqlShowsAMessageUnlessSilent()
         Dim db As New MyDBUtils(dbFile)
         Dim table As DataTable = New DataTable
-        Dim changed As Integer = -1
+        Dim changed As Integer = 0
         Assert.Equal(1, MessageBoxesClosed(Sub() table = db.GetTableFromDB("SELECT * FROM Nowhere", "Nowhere")))
         Assert.Null(table)
+        Assert.Equal(ConnectionState.Closed, db.conn.State)
         Assert.Equal(1, MessageBoxesClosed(Sub() changed = db.ExecuteQuery("DELETE FROM Nowhere")))
-        Assert.Equal(0, changed)
+        ' A failed statement gives -1, not the 0 of a statement that changed no rows.
+        Assert.Equal(-1, changed)
+        Assert.Equal(ConnectionState.Closed, db.conn.State)
         Assert.Equal(0, MessageBoxesClosed(Sub() changed = db.ExecuteQuery("DELETE FROM Nowhere", True)))
     End Sub
 
