@@ -91,10 +91,10 @@ Public Class MODSIMOutputDS
                 Me.CaseSensitive = table.CaseSensitive
 
             ' Locales are compared by their names, for example "en-US", not as objects.
-            If CType(table.Locale.ToString, String) <> CType(table.DataSet.Locale.ToString, String) Then _
+            If table.Locale.ToString <> table.DataSet.Locale.ToString Then _
                 Me.Locale = table.Locale
 
-            If CType(table.Namespace, String) <> CType(table.DataSet.Namespace, String) Then _
+            If table.Namespace <> table.DataSet.Namespace Then _
                 Me.Namespace = table.Namespace
 
             ' Prefix, MinimumCapacity and DisplayExpression are copied unconditionally.
@@ -754,10 +754,10 @@ Public Class MODSIMOutputDS
             If table.CaseSensitive <> table.DataSet.CaseSensitive Then _
                 Me.CaseSensitive = table.CaseSensitive
 
-            If CType(table.Locale.ToString, String) <> CType(table.DataSet.Locale.ToString, String) Then _
+            If table.Locale.ToString <> table.DataSet.Locale.ToString Then _
                 Me.Locale = table.Locale
 
-            If CType(table.Namespace, String) <> CType(table.DataSet.Namespace, String) Then _
+            If table.Namespace <> table.DataSet.Namespace Then _
                 Me.Namespace = table.Namespace
 
             Me.Prefix = table.Prefix
@@ -1322,10 +1322,10 @@ Public Class MODSIMOutputDS
             If table.CaseSensitive <> table.DataSet.CaseSensitive Then _
                 Me.CaseSensitive = table.CaseSensitive
 
-            If CType(table.Locale.ToString, String) <> CType(table.DataSet.Locale.ToString, String) Then _
+            If table.Locale.ToString <> table.DataSet.Locale.ToString Then _
                 Me.Locale = table.Locale
 
-            If CType(table.Namespace, String) <> CType(table.DataSet.Namespace, String) Then _
+            If table.Namespace <> table.DataSet.Namespace Then _
                 Me.Namespace = table.Namespace
 
             Me.Prefix = table.Prefix
@@ -2406,10 +2406,10 @@ Public Class MODSIMOutputDS
             If table.CaseSensitive <> table.DataSet.CaseSensitive Then _
                 Me.CaseSensitive = table.CaseSensitive
 
-            If CType(table.Locale.ToString, String) <> CType(table.DataSet.Locale.ToString, String) Then _
+            If table.Locale.ToString <> table.DataSet.Locale.ToString Then _
                 Me.Locale = table.Locale
 
-            If CType(table.Namespace, String) <> CType(table.DataSet.Namespace, String) Then _
+            If table.Namespace <> table.DataSet.Namespace Then _
                 Me.Namespace = table.Namespace
 
             Me.Prefix = table.Prefix
@@ -3076,10 +3076,10 @@ Public Class MODSIMOutputDS
             If table.CaseSensitive <> table.DataSet.CaseSensitive Then _
                 Me.CaseSensitive = table.CaseSensitive
 
-            If CType(table.Locale.ToString, String) <> CType(table.DataSet.Locale.ToString, String) Then _
+            If table.Locale.ToString <> table.DataSet.Locale.ToString Then _
                 Me.Locale = table.Locale
 
-            If CType(table.Namespace, String) <> CType(table.DataSet.Namespace, String) Then _
+            If table.Namespace <> table.DataSet.Namespace Then _
                 Me.Namespace = table.Namespace
 
             Me.Prefix = table.Prefix
@@ -3853,10 +3853,10 @@ Public Class MODSIMOutputDS
             If table.CaseSensitive <> table.DataSet.CaseSensitive Then _
                 Me.CaseSensitive = table.CaseSensitive
 
-            If CType(table.Locale.ToString, String) <> CType(table.DataSet.Locale.ToString, String) Then _
+            If table.Locale.ToString <> table.DataSet.Locale.ToString Then _
                 Me.Locale = table.Locale
 
-            If CType(table.Namespace, String) <> CType(table.DataSet.Namespace, String) Then _
+            If table.Namespace <> table.DataSet.Namespace Then _
                 Me.Namespace = table.Namespace
 
             Me.Prefix = table.Prefix
@@ -5061,10 +5061,10 @@ Public Class MODSIMOutputDS
             If table.CaseSensitive <> table.DataSet.CaseSensitive Then _
                 Me.CaseSensitive = table.CaseSensitive
 
-            If CType(table.Locale.ToString, String) <> CType(table.DataSet.Locale.ToString, String) Then _
+            If table.Locale.ToString <> table.DataSet.Locale.ToString Then _
                 Me.Locale = table.Locale
 
-            If CType(table.Namespace, String) <> CType(table.DataSet.Namespace, String) Then _
+            If table.Namespace <> table.DataSet.Namespace Then _
                 Me.Namespace = table.Namespace
 
             Me.Prefix = table.Prefix
@@ -5770,10 +5770,10 @@ Public Class MODSIMOutputDS
             If table.CaseSensitive <> table.DataSet.CaseSensitive Then _
                 Me.CaseSensitive = table.CaseSensitive
 
-            If CType(table.Locale.ToString, String) <> CType(table.DataSet.Locale.ToString, String) Then _
+            If table.Locale.ToString <> table.DataSet.Locale.ToString Then _
                 Me.Locale = table.Locale
 
-            If CType(table.Namespace, String) <> CType(table.DataSet.Namespace, String) Then _
+            If table.Namespace <> table.DataSet.Namespace Then _
                 Me.Namespace = table.Namespace
 
             Me.Prefix = table.Prefix
@@ -6485,10 +6485,10 @@ Public Class MODSIMOutputDS
             If table.CaseSensitive <> table.DataSet.CaseSensitive Then _
                 Me.CaseSensitive = table.CaseSensitive
 
-            If CType(table.Locale.ToString, String) <> CType(table.DataSet.Locale.ToString, String) Then _
+            If table.Locale.ToString <> table.DataSet.Locale.ToString Then _
                 Me.Locale = table.Locale
 
-            If CType(table.Namespace, String) <> CType(table.DataSet.Namespace, String) Then _
+            If table.Namespace <> table.DataSet.Namespace Then _
                 Me.Namespace = table.Namespace
 
             Me.Prefix = table.Prefix
