@@ -161,8 +161,7 @@ Public Class ManageUnits
         ' check for bad timseries
         If bad_ts_nodes <> "" Then
             ' The list also holds link names from the loop above.
-            Dim stuff As String = "Negative values were found in timeseries of the following nodes: " & vbCrLf & bad_ts_nodes
-            ModsimModel.Model.FireOnErrorGlobal(stuff)
+            ModsimModel.Model.FireOnErrorGlobal("Negative values were found in timeseries of the following nodes: " & vbCrLf & bad_ts_nodes)
         End If
         mi.FireOnMessage("Finished processing time series")
         Return True
@@ -235,7 +234,7 @@ Public Class ManageUnits
         Dim EndDate As DateTime = ModsimModel.TimeStepManager.endingDate
         Dim cur_row As Integer, last_row As Integer, final_row As Integer
 
-        Dim next_date As DateTime, y_factor As DateTime, next_ini_date As DateTime
+        Dim next_date As DateTime, y_factor As DateTime
 
         Try
             ' gets the datatable and cleans it up.  Makes an entry for the first dataentry at the beginning of the time
@@ -581,7 +580,6 @@ Public Class ManageUnits
                                              ByVal IntervalDays As Integer, _
                                              ByVal TSTimeStep As String, _
                                              ByVal TSUnits As String) As Double
-        Dim vUnits() As String = Split(ModsimModel.defaultFlowUnits, "/")
         Dim UnitConv As Single = VolUnit2DefUnit(TSUnits, ModsimModel)
         If TSTimeStep <> "" Then
             ' Rate times interval length over the series' step length at StartDate. Example:
@@ -751,7 +749,6 @@ Public Class ManageUnits
     ''' step part.
     ''' </summary>
     Public Shared Function TimestepString(ByVal ModsimModel As ModsimModel.Model) As String
-        Dim ModsimTimestep As ModsimRunTimeStep
         Dim tstr As String = Nothing
         Select Case ModsimModel.timeStep
             Case ModsimRunTimeStep.timeStep_day

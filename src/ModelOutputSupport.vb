@@ -419,7 +419,6 @@ Partial Public Class ModelOutputSupport
 		Dim fPath As String = System.IO.Path.GetFullPath(mName)
 		Dim dir As String = System.IO.Path.GetDirectoryName(fPath)
 		Dim b As String = System.IO.Path.GetFileNameWithoutExtension(mName)
-		Dim e As String = System.IO.Path.GetExtension(mName)
 		Return dir & "\" & b
 	End Function
 #End Region
@@ -503,8 +502,7 @@ Partial Public Class ModelOutputSupport
 		' Single quotes are doubled so the name stays one string literal inside the Select filter.
 		foundRows = myTable.Select("LName = '" & Replace(linkName, "'", "''") & "'")
 		If foundRows.Length = 1 Then
-			Dim n As Integer = CInt(foundRows(0)("LNumber"))
-			Return n
+			Return CInt(foundRows(0)("LNumber"))
 		Else
 			System.Windows.Forms.MessageBox.Show("Link named" & linkName & " not found in the output")
 			' Nothing converts to 0 for an Integer return.
@@ -520,10 +518,6 @@ Partial Public Class ModelOutputSupport
 
         m_MODSIMOutputDS.Tables("DEMOutput").Clear()
         m_MODSIMOutputDS.Tables("NON_STOROutput").Clear()
-
-        Dim noOfRows As Object
-        Dim myTable As DataTable = m_MODSIMOutputDS.Tables("DEMOutput")
-        noOfRows = myTable.Rows.Count
     End Sub
 #End Region
 

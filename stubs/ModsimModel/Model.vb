@@ -16,7 +16,6 @@ Public Class Model
     Public accuracy As Integer
     ''' <summary>0 English units, else metric.</summary>
     Public iut As Integer
-    Public defaultFlowUnits As String = ""
     ''' <summary>The model file's name.</summary>
     Public fname As String = ""
     Public mInfo As New ModelInfo
