@@ -234,7 +234,7 @@ Public Class ManageUnits
         Dim EndDate As DateTime = ModsimModel.TimeStepManager.endingDate
         Dim cur_row As Integer, last_row As Integer, final_row As Integer
 
-        Dim next_date As DateTime, y_factor As DateTime
+        Dim next_date As DateTime, interval_end As DateTime
 
         Try
             ' gets the datatable and cleans it up.  Makes an entry for the first dataentry at the beginning of the time
@@ -419,9 +419,9 @@ Public Class ManageUnits
                             ' It reads the row after it to bound the step, so a row must exist
                             ' past every matched date; the rows appended beyond EndDate supply
                             ' it near the end.
-                            y_factor = MinDate(ds_ini_date, DT.Rows(cur_row + 2)(0))
+                            interval_end = MinDate(ds_ini_date, DT.Rows(cur_row + 2)(0))
                         Else
-                            y_factor = MinDate(ds_ini_date, next_date)
+                            interval_end = MinDate(ds_ini_date, next_date)
                             If ts.Interpolate Then
                                 ' Fraction of the way from the previous input date to
                                 ' next_date. Example: rows on 1 Jan and 31 Jan with ds_date 16
@@ -434,7 +434,7 @@ Public Class ManageUnits
                         ' counts only its first part here. Example: step 1 Mar to 1 Apr with
                         ' input dates 1 Mar and 16 Mar gives 15 days; the loop below adds the
                         ' other 16.
-                        interval_days = y_factor.Subtract(ds_date).Days
+                        interval_days = interval_end.Subtract(ds_date).Days
 
                         For col = 1 To NewTable.Columns.Count - 1  'Loop for the second column(s)
                             Dim num As Double
@@ -485,8 +485,8 @@ Public Class ManageUnits
                     '  when the Interval (usually a month or week) is larger than the time step.
                     last_row = NewTable.Rows.Count
                     Do While ds_date <= next_date And next_date < ds_ini_date
-                        y_factor = MinDate(ds_ini_date, DT.Rows(cur_row + 1)(0))
-                        interval_days = y_factor.Subtract(next_date).Days
+                        interval_end = MinDate(ds_ini_date, DT.Rows(cur_row + 1)(0))
+                        interval_days = interval_end.Subtract(next_date).Days
                         Dim num As Double
                         For col = 1 To NewTable.Columns.Count - 1  'Loop for the second column(s)
                             num = DT.Rows(cur_row)(col)
@@ -502,7 +502,7 @@ Public Class ManageUnits
                             dr(col) = dr(col) + num
                         Next
                         cur_row = cur_row + 1
-                        next_date = y_factor
+                        next_date = interval_end
                     Loop
 
                     ' Step back because the outer Do increments cur_row before reading the
