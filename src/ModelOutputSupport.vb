@@ -489,7 +489,7 @@ Partial Public Class ModelOutputSupport
 		If foundRows.Length <> 1 Then
 			Return -1
 		Else
-			Return CLng((foundRows(0)(OutputType.ToString)))
+			Return CLng(foundRows(0)(OutputType.ToString))
 		End If
 	End Function
 
